@@ -110,9 +110,9 @@ Public Class frmAbout
         Me.lblLicensedTo.Text = _sLicensedTo
         Me.lblLicenseType.Text = _sLicenseType
         Me.lblMaintenance.Text = _sMaintCoverage
-        ' MaintCoverage must be set before the form loads, or ToLower throws on Nothing. The match
-        ' ignores case, and the red colour is never reset.
-        If _sMaintCoverage.ToLower.Contains("has expired") Then Me.lblMaintenance.ForeColor = Color.Red
+        ' An unset MaintCoverage leaves the colour as it is. The match ignores case, and the red
+        ' colour is never reset.
+        If _sMaintCoverage IsNot Nothing AndAlso _sMaintCoverage.ToLower.Contains("has expired") Then Me.lblMaintenance.ForeColor = Color.Red
         Me.lblPurchaseDate.Text = _sPurchaseDate
         Me.lblReleased.Text = _sReleaseDate
         Me.lblVersion.Text = _sSoftwareVersion

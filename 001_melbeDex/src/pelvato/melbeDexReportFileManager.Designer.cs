@@ -10,7 +10,7 @@ namespace pelvato
         public void DownloadReportDefinitionFile(string applicationPath, bool isSilent = false)
         {
             _issilent = isSilent;
-            StartDownload("https://updates.example/downloads/melbeDexReports.xml", applicationPath);
+            StartDownload(Properties.Settings.Default.ReportDefinitionUrl, applicationPath);
         }
 
 

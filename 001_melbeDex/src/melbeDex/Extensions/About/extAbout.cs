@@ -26,7 +26,7 @@ namespace melbeDex.Extensions.About
         {
             // The dialog is modal and is disposed when it closes, so this call blocks until the
             // user dismisses it.
-            using (pelvato.frmAbout frm = new pelvato.frmAbout())
+            using (libExtensions.frmAbout frm = new libExtensions.frmAbout())
             {
                 frm.SoftwareVersion = _sSoftwareVersion;
                 frm.ReleaseDate = _sReleaseDate;

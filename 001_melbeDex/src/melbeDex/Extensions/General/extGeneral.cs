@@ -119,17 +119,18 @@ namespace melbeDex.Extensions.General
         {
             // Method 1 
             string localIP = string.Empty;
+            _siperrormsg = string.Empty;
             try
             {
                 using (Socket socket = new Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp))
                 {
                     // Connecting a UDP socket sends no packet. It only makes the OS choose the
                     // outbound interface, whose address is then read back.
-                    socket.Connect("8.8.8.8", 65530);
+                    socket.Connect(pelvato.Properties.Settings.Default.IPProbeAddress, 65530);
                     localIP = (socket.LocalEndPoint as IPEndPoint)?.Address.ToString() ?? string.Empty;
                 }
             }
-            catch (Exception) { localIP = string.Empty; }
+            catch (Exception ex) { localIP = string.Empty; _siperrormsg = ex.Message; }
 
             // If IP Address could not be found via first method, try this alt method
             if (string.IsNullOrEmpty(localIP)) 
@@ -138,7 +139,7 @@ namespace melbeDex.Extensions.General
                 {
                     localIP = GetLocalIpAddressAlt();
                 }
-                catch (Exception) { localIP = string.Empty; }
+                catch (Exception ex) { localIP = string.Empty; _siperrormsg = ex.Message; }
             }
 
 

@@ -1,0 +1,57 @@
+' The example host: it does the part of the diving-meet program that loads the library. Each line
+' of standard input is a ProgId, a member and its arguments, separated by tabs; a member written
+' Name= with one argument sets that property.
+Imports System.Reflection
+Imports System.Threading
+
+Module Host
+
+    ' Each ProgId is created once and kept, as the host keeps its objects for the whole run.
+    Private ReadOnly Objects As New Dictionary(Of String, Object)
+
+    <STAThread>
+    Sub Main()
+        SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim line As String = Console.ReadLine()
+        Do While line IsNot Nothing
+            Dim parts As String() = line.Split(ControlChars.Tab)
+            If parts.Length >= 2 Then
+                Try
+                    Dim result As Object = CallMember(parts(0), parts(1), parts.Skip(2).Cast(Of Object)().ToArray())
+                    If result IsNot Nothing Then Console.WriteLine(result)
+                Catch ex As Exception
+                    Console.WriteLine("Error: " & If(ex.InnerException, ex).Message)
+                End Try
+                ' Lets a download, its progress form and the dialogs finish before the next line.
+                Do While Application.OpenForms.Count > 0
+                    Application.DoEvents()
+                    Thread.Sleep(20)
+                Loop
+            End If
+            line = Console.ReadLine()
+        Loop
+    End Sub
+
+    Private Function CallMember(progId As String, member As String, args As Object()) As Object
+        Dim target As Object = Nothing
+        If Not Objects.TryGetValue(progId, target) Then
+            target = CreateObject(progId)
+            Objects(progId) = target
+            Dim testEvent As EventInfo = target.GetType().GetEvent("TestEvent")
+            If testEvent IsNot Nothing Then
+                testEvent.AddEventHandler(target, [Delegate].CreateDelegate(testEvent.EventHandlerType,
+                    GetType(Host).GetMethod(NameOf(OnTestEvent), BindingFlags.NonPublic Or BindingFlags.Static)))
+            End If
+        End If
+        If member.EndsWith("=") Then
+            CallByName(target, member.TrimEnd("="c), CallType.Let, args)
+            Return Nothing
+        End If
+        Return CallByName(target, member, CallType.Method, args)
+    End Function
+
+    Private Sub OnTestEvent(sMessage As String)
+        Console.WriteLine("TestEvent: " & sMessage)
+    End Sub
+
+End Module
