@@ -23,7 +23,7 @@ namespace pelvaTo.Tests
         public void GetLocalIPAddressAnswersTheProbesAddressOrTellsWhyTheFallbackFailed()
         {
             var general = new extGeneral();
-            string fallbackError = null;
+            string fallbackError = null, probe = Settings.Default.IPProbeAddress;
             try { general.GetLocalIpAddressAlt(); } catch (Exception ex) { fallbackError = ex.Message; }
             try
             {
@@ -36,7 +36,7 @@ namespace pelvaTo.Tests
                 Assert.NotNull(fallbackError);
                 Assert.Equal(fallbackError, general.IPErrorMsg);
             }
-            finally { Settings.Default["IPProbeAddress"] = "8.8.8.8"; }
+            finally { Settings.Default["IPProbeAddress"] = probe; }
         }
     }
 }
