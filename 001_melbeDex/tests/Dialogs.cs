@@ -13,15 +13,36 @@ namespace pelvaTo.Tests
     /// <summary>
     /// Runs a job on a Windows Forms thread as the host does: every modal dialog that opens is
     /// described (title, message, the text of its controls) and closed, then messages are pumped
-    /// until no form is open.
+    /// until no form is open and every asynchronous operation started on the thread, such as a
+    /// download, has run its completion. Throws if that takes more than 20 seconds.
     /// </summary>
     internal static class Dialogs
     {
+        /// <summary>Counts the operations started and the callbacks posted that haven't run yet.</summary>
+        private sealed class CountingContext : SynchronizationContext
+        {
+            private readonly WindowsFormsSynchronizationContext _forms = new WindowsFormsSynchronizationContext();
+            public int Pending;
+            public override SynchronizationContext CreateCopy() => this;
+            public override void OperationStarted() => Interlocked.Increment(ref Pending);
+            public override void OperationCompleted() => Interlocked.Decrement(ref Pending);
+            public override void Send(SendOrPostCallback callback, object state) => _forms.Send(callback, state);
+
+            public override void Post(SendOrPostCallback callback, object state)
+            {
+                Interlocked.Increment(ref Pending);
+                _forms.Post(s => { try { callback(s); } finally { Interlocked.Decrement(ref Pending); } }, state);
+            }
+        }
+
         public static List<string> Run(Action job)
         {
             var seen = new List<string>();
             var before = SynchronizationContext.Current;
-            SynchronizationContext.SetSynchronizationContext(new WindowsFormsSynchronizationContext());
+            var context = new CountingContext();
+            SynchronizationContext.SetSynchronizationContext(context);
+            // Else Mono puts a context of its own in place when the first control is made.
+            WindowsFormsSynchronizationContext.AutoInstall = false;
             var timer = new System.Windows.Forms.Timer { Interval = 200 };
             timer.Tick += (s, e) =>
             {
@@ -36,8 +57,9 @@ namespace pelvaTo.Tests
                 timer.Start();
                 job();
                 var clock = Stopwatch.StartNew();
-                while (Application.OpenForms.Count > 0 && clock.Elapsed.TotalSeconds < 20)
+                while (Application.OpenForms.Count > 0 || context.Pending > 0)
                 {
+                    if (clock.Elapsed.TotalSeconds > 20) throw new TimeoutException("The job did not finish.");
                     Application.DoEvents();
                     Thread.Sleep(20);
                 }
@@ -45,6 +67,7 @@ namespace pelvaTo.Tests
             finally
             {
                 timer.Dispose();
+                WindowsFormsSynchronizationContext.AutoInstall = true;
                 SynchronizationContext.SetSynchronizationContext(before);
             }
             return seen;

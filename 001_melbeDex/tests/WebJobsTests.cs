@@ -98,6 +98,18 @@ namespace pelvaTo.Tests
         }
 
         [Fact]
+        public void SilentDownloadReportDefinitionFileSavesTheFile()
+        {
+            string appPath = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName;
+            Settings.Default["ReportDefinitionUrl"] = Server + "/downloads/melbeDexReports.xml";
+
+            var shown = Dialogs.Run(() => _general.DownloadReportDefinitionFile(appPath, true));
+
+            Assert.True(File.Exists(Path.Combine(appPath, "melbeDexReports.xml")));
+            Assert.Contains("Download Complete", Assert.Single(shown));
+        }
+
+        [Fact]
         public void DownloadReportDefinitionFileFromAMissingAddressSavesNothing()
         {
             string appPath = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())).FullName;

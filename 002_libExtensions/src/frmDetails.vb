@@ -59,10 +59,10 @@ Public Class frmDetails
 
 
     ''' <summary>
-    ''' Hides rather than closes, so the instance can be shown again. Enter also triggers this
-    ''' through AcceptButton.
+    ''' Closes the modal dialog, which hides it without disposing it, so the instance can be shown
+    ''' again. Enter also triggers this through AcceptButton.
     ''' </summary>
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 End Class

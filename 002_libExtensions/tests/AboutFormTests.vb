@@ -47,10 +47,11 @@ Public Class AboutFormTests
                     If dialog Is Nothing OrElse Not dialog.Visible Then Return
                     details = {"lblLicensedTo", "lblContact", "lblEmail", "lblPhone", "lblAddress", "lblCSZ"}.
                         Select(Function(name) Label(dialog, name)).ToArray()
-                    dialog.Close()
+                    CType(dialog.Controls.Find("btnClose", True)(0), Button).PerformClick()
                 End Sub
             timer.Start()
             CType(frm.Controls.Find("btnContact", True)(0), Button).PerformClick()
+            Assert.True(frm.Enabled)
         End Using
         Assert.Equal({"County Club", "Pat", "pat@club.example", "555-0100", "1 Pool Road", "Springfield"}, details)
     End Sub
