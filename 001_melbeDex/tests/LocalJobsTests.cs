@@ -3,7 +3,10 @@ using System.Collections.Generic;
 using System.Configuration;
 using System.Diagnostics;
 using System.IO;
+using System.Net;
+using System.Net.Sockets;
 using System.Reflection;
+using System.Text;
 using System.Threading;
 using melbeDex.Extensions.Database;
 using melbeDex.Extensions.General;
@@ -104,9 +107,36 @@ namespace pelvaTo.Tests
         }
 
         [Fact]
-        public void HasInternetAccessIsFalseWithNoWayOut()
+        public void HasInternetAccessIsFalseWithNoWayOutAndTrueWhenTheLastCheckAnswers204()
         {
             Assert.False(_general.HasInternetAccess());
+
+            // A proxy on this machine refuses the sites and answers generate_204 with its 204.
+            var proxy = new TcpListener(IPAddress.Loopback, 0);
+            proxy.Start();
+            new Thread(() =>
+            {
+                try
+                {
+                    while (true)
+                    {
+                        using (var client = proxy.AcceptTcpClient())
+                        {
+                            var stream = client.GetStream();
+                            string request = new StreamReader(stream).ReadLine();
+                            byte[] answer = Encoding.ASCII.GetBytes(request.Contains("generate_204")
+                                ? "HTTP/1.1 204 No Content\r\nConnection: close\r\n\r\n"
+                                : "HTTP/1.1 503 Service Unavailable\r\nContent-Length: 0\r\nConnection: close\r\n\r\n");
+                            stream.Write(answer, 0, answer.Length);
+                        }
+                    }
+                }
+                catch (SocketException) { }
+            }) { IsBackground = true }.Start();
+            IWebProxy before = WebRequest.DefaultWebProxy;
+            WebRequest.DefaultWebProxy = new WebProxy("http://" + proxy.LocalEndpoint);
+            try { Assert.True(_general.HasInternetAccess()); }
+            finally { WebRequest.DefaultWebProxy = before; proxy.Stop(); }
         }
 
         [Fact]

@@ -54,10 +54,13 @@ namespace pelvaTo.Tests
             string id = Guid.NewGuid().ToString();
             _general.PostLiveScores("<scores />", id, 7);
             Assert.Equal($"Posted {id}: 2 post(s).", _general.PostLiveScores("<scores2 />", id, 8));
-            Assert.Null(_general.PostError);
+            Assert.Equal("", _general.PostError);
 
             Assert.Equal("", _general.PostLiveScores("<scores />", "", 9));
             Assert.Contains("No ID was sent.", _general.PostError);
+
+            Assert.Equal($"Posted {id}: 3 post(s).", _general.PostLiveScores("<scores3 />", id, 10));
+            Assert.Equal("", _general.PostError);
         }
 
         [Fact]
@@ -67,6 +70,9 @@ namespace pelvaTo.Tests
 
             Assert.Equal("", _general.GetGovBodyRules("NOBODY"));
             Assert.Contains("Unknown governing body NOBODY.", _general.PostError);
+
+            _general.GetGovBodyRules("FINA");
+            Assert.Equal("", _general.PostError);
         }
 
         [Fact]
@@ -106,7 +112,7 @@ namespace pelvaTo.Tests
             var shown = Dialogs.Run(() => _general.DownloadReportDefinitionFile(appPath, true));
 
             Assert.True(File.Exists(Path.Combine(appPath, "melbeDexReports.xml")));
-            Assert.Contains("Download Complete", Assert.Single(shown));
+            Assert.Empty(shown);
         }
 
         [Fact]

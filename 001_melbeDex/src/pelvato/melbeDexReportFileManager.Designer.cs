@@ -76,16 +76,20 @@ namespace pelvato
                                                       MessageBoxButtons.OK,
                                                       MessageBoxIcon.Warning);
                                     }
+                                    downloadForm.Close();
                                     return;
                                 }
 
                                 // Copy the file to the destination (overwrite if exists)
                                 File.Copy(tempPath, destPath, true);
 
-                                MessageBox.Show("The melbeDex report definition file has been downloaded and saved to your computer.",
-                                                "Download Complete",
-                                                MessageBoxButtons.OK,
-                                                MessageBoxIcon.Information);
+                                if (!_issilent)
+                                {
+                                    MessageBox.Show("The melbeDex report definition file has been downloaded and saved to your computer.",
+                                                    "Download Complete",
+                                                    MessageBoxButtons.OK,
+                                                    MessageBoxIcon.Information);
+                                }
                             }
                             catch (Exception ex)
                             {

@@ -206,8 +206,8 @@ namespace melbeDex.Extensions.General
         public string UploadMeetResults(string sMeetGUID, string sEventGUID, string sMeetName, string sEventName, string sPostedBy, string sXMLData, bool bSendToTestSite)
         {
             string sResult = string.Empty;
-            // PostError is cleared here only. PostLiveScores does not clear it, so after a
-            // successful post it can still hold an older message.
+            // PostError is cleared at the start of each call that stores its error there, so it
+            // holds only this call's error.
             _posterror = string.Empty;
             try
             {
@@ -230,6 +230,7 @@ namespace melbeDex.Extensions.General
         public string PostLiveScores(string sData, string sID, int lCRC)
         {
             string sResult = string.Empty;
+            _posterror = string.Empty;
             try
             {
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
@@ -335,8 +336,8 @@ namespace melbeDex.Extensions.General
             {
                 try
                 {
-                    // This endpoint is named to return 204, but only a 200 is accepted below, so
-                    // this check passes only if something between here and the server answers 200.
+                    // This endpoint answers 204; a 200 from something between here and the server
+                    // counts too, as it does for the checks above.
                     HttpWebRequest request = (HttpWebRequest)WebRequest.Create("http://clients3.google.com/generate_204");
                     request.Method = "HEAD";
                     request.Timeout = timeoutMilliseconds;
@@ -345,7 +346,7 @@ namespace melbeDex.Extensions.General
 
                     using (HttpWebResponse response = (HttpWebResponse)request.GetResponse())
                     {
-                        hasConnection = response.StatusCode == HttpStatusCode.OK;
+                        hasConnection = response.StatusCode == HttpStatusCode.NoContent || response.StatusCode == HttpStatusCode.OK;
                     }
                 }
                 catch
@@ -376,6 +377,7 @@ namespace melbeDex.Extensions.General
         public string GetGovBodyRules(string sGovbody)
         {
             string sXML = string.Empty;
+            _posterror = string.Empty;
             try
             {
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
