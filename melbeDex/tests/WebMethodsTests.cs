@@ -10,8 +10,8 @@ using Xunit;
 
 namespace pelvaTo.Tests
 {
-    /// <summary>The web jobs of extGeneral, run against the stand-in in stubs/.</summary>
-    public class WebJobsTests
+    /// <summary>The web methods of extGeneral, run against the stand-in in stubs/.</summary>
+    public class WebMethodsTests
     {
         private static readonly string Data = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data");
         private static readonly string Server = StartStub();

@@ -14,8 +14,8 @@ using Xunit;
 
 namespace pelvaTo.Tests
 {
-    /// <summary>The jobs of extGeneral and extDatabase that need no server.</summary>
-    public class LocalJobsTests
+    /// <summary>The methods of extGeneral and extDatabase that need no server.</summary>
+    public class LocalMethodsTests
     {
         private readonly extGeneral _general = new extGeneral();
 
